@@ -1,0 +1,12 @@
+Namespace My
+
+    Partial Friend Class MyApplication
+
+        ''' <summary>
+        ''' Runs in the running copy when IsSingleInstance turns away a second launch.
+        ''' </summary>
+        Private Sub MyApplication_StartupNextInstance(ByVal sender As Object, ByVal e As Microsoft.VisualBasic.ApplicationServices.StartupNextInstanceEventArgs) Handles Me.StartupNextInstance
+            MessageBox.Show("既に起動しています", "警告", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        End Sub
+    End Class
+End Namespace
