@@ -182,4 +182,63 @@ Partial Public Class MainForm
         GameSetting.VoiceFlag = False
         GameSetting.TrialMode = True
     End Sub
+
+    'ゲームフォーム上の一部ピクチャーボックスの共通設定(基準解像度での配置)
+    Private Sub SetGameFormCtrlProperty()
+        Dim W As Integer = GameSetting.Resol_Width
+        Dim H As Integer = GameSetting.Resol_Height
+        Dim u As Double = H / 480                   '縦480を基準とした比率
+        Dim m As Integer = CInt(8 * u)              '余白
+        Dim i As Integer
+
+        'ライフ画像(左上にプレイヤー、右上にコンピュータ、6個ずつが画面の半分に収まる大きさ)
+        Dim L As Integer = CInt(Math.Min((16 + 8 * GameSetting.LifeImgSize) * u, (W / 2 - m) / 6 - 2))
+        GameSetting.Life_Size = New Size(L, L)
+        For i = 0 To 5
+            GameSetting.P_Life_Point(i) = New Point(m + i * (L + 2), m)
+            GameSetting.C_Life_Point(i) = New Point(W - m - L - i * (L + 2), m)
+        Next
+        'ライフカウント(life_opt 0 の時、1個目のライフ画像の内側)
+        GameSetting.LifeCount_Size = New Size(L * 2, L)
+        GameSetting.LifeCount_Point(0) = New Point(m + L + 2, m)
+        GameSetting.LifeCount_Point(1) = New Point(W - m - L * 3 - 2, m)
+
+        'メッセージウィンドウ(左下)と顔グラフィック(右下)
+        Dim F As Integer = CInt(90 * u)
+        GameSetting.FacePic_Size = New Size(F, F)
+        GameSetting.FacePic_Point = New Point(W - m - F, H - m - F)
+        GameSetting.MsgWnd_Size = New Size(W - m * 3 - F, F)
+        GameSetting.MsgWnd_Point = New Point(m, H - m - F)
+
+        'プレイヤーの手(メッセージウィンドウの上の中央)、左右選択の画像も同じ段
+        Dim C As Integer = CInt(64 * u)
+        Dim HandTop As Integer = H - m * 2 - F - C
+        GameSetting.P_Choice_Size = New Size(C, C)
+        For i = 0 To 2
+            GameSetting.P_Choice_Point(i) = New Point((W - C * 3 - m * 2) \ 2 + i * (C + m), HandTop)
+        Next
+        GameSetting.LR_Choice_Point(0) = New Point(W \ 2 - m - C, HandTop)
+        GameSetting.LR_Choice_Point(1) = New Point(W \ 2 + m, HandTop)
+
+        'コンピュータの手(ライフの下の中央)、左右選択時の画像も同じ位置
+        GameSetting.C_Choice_Size = New Size(C, C)
+        GameSetting.C_Choice_Point = New Point((W - C) \ 2, m * 2 + L)
+        GameSetting.LR_ComChoice_Size = GameSetting.C_Choice_Size
+        GameSetting.LR_ComChoice_Point = GameSetting.C_Choice_Point
+
+        'LATER-TIMEウィンドウ(コンピュータの手の下)とMORE-TIMEウィンドウ(手の段までの中央)
+        GameSetting.LaterWnd_Size = New Size(W \ 2, CInt(48 * u))
+        GameSetting.LaterWnd_Point = New Point(W \ 4, m * 3 + L + C)
+        GameSetting.MoreWnd_Size = New Size(W * 2 \ 3, CInt(96 * u))
+        GameSetting.MoreWnd_Point = New Point(W \ 6, (m * 2 + L + C + HandTop - GameSetting.MoreWnd_Size.Height) \ 2)
+
+        'スタッフロールウインドウ
+        GameSetting.Staffroll_Size = New Size(W * 8 \ 10, H * 3 \ 4)
+        GameSetting.Staffroll_Point = New Point(W \ 10, H \ 8)
+
+        '立ち絵(中央・左・右、下端揃え)
+        GameSetting.StandPic_Point(0) = New Point((W - GameSetting.StandPic_Width) \ 2, H - GameSetting.StandPic_Height)
+        GameSetting.StandPic_Point(1) = New Point(0, H - GameSetting.StandPic_Height)
+        GameSetting.StandPic_Point(2) = New Point(W - GameSetting.StandPic_Width, H - GameSetting.StandPic_Height)
+    End Sub
 End Class

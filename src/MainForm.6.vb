@@ -661,6 +661,41 @@ Partial Public Class MainForm
         End If
     End Sub
 
+    'ライン単位選択分岐の選択肢をメッセージウィンドウに配置して描画
+    Private Sub DrawSelectStr()
+        Dim i As Integer
+        'メッセージ描画中であれば強制終了
+        If md_MsgWnd.MW_Drawing = True Then
+            md_MsgWnd.DrawMsgTimer.Enabled = False
+            md_MsgWnd.MW_Drawing = False
+        End If
+
+        ' Bounds are in TempMsgWndPic's unscaled units, one choice per line inside the margin.
+        ReDim SelectStrSize(SelectStr.GetLength(0) - 1)
+        ReDim SelectStrPoint(SelectStr.GetLength(0) - 1)
+        Dim y As Integer = GameSetting.MW_Margin
+        For i = 0 To SelectStr.GetLength(0) - 1
+            SelectStrSize(i) = TextRenderer.MeasureText(SelectStr(i, 0), MW_Font, Nothing, TextFormatFlags.NoPrefix)
+            SelectStrPoint(i) = New Point(GameSetting.MW_Margin, y)
+            y += SelectStrSize(i).Height + 2
+        Next
+
+        ' Extra play starts on the first seen choice, and -1 when no choice was seen.
+        ChoiceSelectNo = 0
+        If ExtraPlayFlag = True Then
+            ChoiceSelectNo = -1
+            For i = 0 To SelectStr.GetLength(0) - 1
+                If CType(SelectStr(i, 2), Boolean) = True Then
+                    ChoiceSelectNo = CShort(i)
+                    Exit For
+                End If
+            Next
+        End If
+        Blink = True
+        SelectFlag = True
+        DrawSelectStrRect()
+    End Sub
+
     'ライン単位選択分岐用選択文字描画
     Private Sub DrawSelectStrRect()
         Dim i As Integer

@@ -16,8 +16,8 @@ Partial Public Class MainForm
 
 	Public ms As New MciSound						'MIDI/MP3再生の呼び出し
 
-	Private PrimaryCode As String = "PRIMARY_CODE_PLACEHOLDER"
-	Private SecondaryCode As String = "SECONDARY_CODE_PLACEHOLDER"
+	Private PrimaryCode As String = "9bc6ae8992bb8887a8cc"
+	Private SecondaryCode As String = "8ab890bcbbc7b7aecdac8a9597ca8b"
 
 	Public CryptoKey As String
 
