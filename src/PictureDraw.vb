@@ -47,7 +47,7 @@ Public Class PictureDraw
 				'復号ファイル名
 				DecryptedFile = MainForm.TempFolderPath & "\" & FileName
 				'ビットマップファイルのオープン
-				TmpImg = System.Drawing.Bitmap.FromFile(DecryptedFile)
+				TmpImg = System.Drawing.Bitmap.FromFile(DecryptedFile.Replace("\", "/"))
 
 				'透過フラグがたっていればピクチャー上の〔0,0〕にある色を透過処理
 				If trnsFlag = True Then TmpImg.MakeTransparent(TmpImg.GetPixel(0, 0))
