@@ -11,7 +11,7 @@ Imports System.Drawing
 Imports System.Drawing.Imaging
 Imports Velnonor
 
-Module Editor
+Public Module Editor
     'MainForm と同じ二つのコード(鍵は実行時に HexBinConvert で作る)
     Private ReadOnly Key As String = HexBinConvert.HexToString("9bc6ae8992bb8887a8cc" & "8ab890bcbbc7b7aecdac8a9597ca8b")
     Private DataPath As String

@@ -1,0 +1,151 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Threading
+Imports System.Windows.Forms
+Imports Velnonor
+
+''' <summary>
+''' Runs the player's own MainForm (the default instance that My.Application shows) on a UI thread
+''' of the test's own, and works it as a player would: clicks reach the controls' own mouse events.
+''' </summary>
+Public Module Player
+    Public ReadOnly Dir As String = AppDomain.CurrentDomain.BaseDirectory
+    Public ReadOnly UserDir As String = Path.Combine(Path.GetTempPath(), "velnonor-tests-user")
+
+    Sub New()
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", UserDir)
+    End Sub
+
+    ''' <summary>Builds the sample game with the editor stand-in, or removes the game folder.</summary>
+    Public Sub Game(ByVal built As Boolean, Optional ByVal freshUser As Boolean = True)
+        If Directory.Exists(Path.Combine(Dir, "Data")) Then Directory.Delete(Path.Combine(Dir, "Data"), True)
+        If freshUser AndAlso Directory.Exists(UserDir) Then Directory.Delete(UserDir, True)
+        If built Then Editor.Main(New String() {Path.Combine(Dir, "sample"), Dir})
+    End Sub
+
+    ''' <summary>Runs body on a new UI thread and rethrows what it threw.</summary>
+    Public Sub OnUi(ByVal body As Action)
+        Dim failure As Exception = Nothing
+        Dim t As New Thread(Sub()
+                                Try
+                                    body()
+                                Catch ex As Exception
+                                    failure = ex
+                                End Try
+                            End Sub)
+        t.SetApartmentState(ApartmentState.STA)
+        t.Start()
+        If Not t.Join(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("UI thread did not finish")
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    Public ReadOnly Property Form As MainForm
+        Get
+            Return Global.Velnonor.My.MyProject.Forms.MainForm
+        End Get
+    End Property
+
+    ''' <summary>Shows the form and waits for the title screen.</summary>
+    Public Function StartToTitle() As MainForm
+        Dim f As MainForm = Form
+        f.Show()
+        WaitUntil(Function() f.TittlePic.Visible AndAlso f.MeStartingFlag, 20000)
+        Return f
+    End Function
+
+    Public Sub Pump(ByVal ms As Integer)
+        Dim until As DateTime = DateTime.Now.AddMilliseconds(ms)
+        Do
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop While DateTime.Now < until
+    End Sub
+
+    Public Sub WaitUntil(ByVal cond As Func(Of Boolean), Optional ByVal timeout As Integer = 10000)
+        Dim until As DateTime = DateTime.Now.AddMilliseconds(timeout)
+        Do Until cond()
+            If DateTime.Now > until Then Throw New TimeoutException("condition not met")
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop
+    End Sub
+
+    Private Sub Raise(ByVal c As Control, ByVal name As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, New Object() {e})
+    End Sub
+
+    ''' <summary>A click as the control's MouseUp sees it, then the events it starts run.</summary>
+    Public Sub Click(ByVal c As Control, Optional ByVal button As MouseButtons = MouseButtons.Left, Optional ByVal wait As Integer = 300)
+        Raise(c, "OnMouseUp", New MouseEventArgs(button, 1, 0, 0, 0))
+        Pump(wait)
+    End Sub
+
+    Public Sub Hover(ByVal c As Control)
+        Raise(c, "OnMouseHover", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>Puts the real cursor on a point of the control, for handlers that read Cursor.Position.</summary>
+    Public Sub MoveTo(ByVal c As Control, ByVal x As Integer, ByVal y As Integer)
+        Cursor.Position = c.PointToScreen(New Drawing.Point(x, y))
+        Raise(c, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, x, y, 0))
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next modal dialog (a MessageBox or the options form) from inside its own loop:
+    ''' act gets the dialog and its message text. Returns the caption and text seen.
+    ''' </summary>
+    Public Function AnswerDialog(ByVal act As Action(Of Form)) As String()
+        Dim seen(1) As String
+        Dim owner As Form = Form
+        Dim tm As New Windows.Forms.Timer With {.Interval = 200}
+        AddHandler tm.Tick, Sub()
+                                For Each d As Form In Application.OpenForms
+                                    If d IsNot owner AndAlso d.Visible AndAlso d.Modal Then
+                                        tm.Stop()
+                                        seen(0) = d.Text
+                                        Dim text As FieldInfo = d.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                                        If text IsNot Nothing Then seen(1) = CStr(text.GetValue(d))
+                                        act(d)
+                                        Exit For
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
+        Return seen
+    End Function
+
+    ''' <summary>Presses the dialog's button with this text (OK, Yes, No).</summary>
+    Public Sub Press(ByVal d As Form, ByVal text As String)
+        For Each b As Button In AllButtons(d)
+            If b.Text = text Then b.PerformClick() : Exit Sub
+        Next
+        Throw New InvalidOperationException("no button " & text)
+    End Sub
+
+    Private Iterator Function AllButtons(ByVal c As Control) As IEnumerable(Of Button)
+        For Each child As Control In c.Controls
+            If TypeOf child Is Button Then Yield CType(child, Button)
+            For Each b As Button In AllButtons(child)
+                Yield b
+            Next
+        Next
+    End Function
+
+    Public Function GetField(Of T)(ByVal o As Object, ByVal name As String) As T
+        Return CType(o.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(o), T)
+    End Function
+
+    Public Sub SetField(ByVal o As Object, ByVal name As String, ByVal value As Object)
+        o.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).SetValue(o, value)
+    End Sub
+
+    Public Function CallPrivate(ByVal o As Object, ByVal name As String, ParamArray args() As Object) As Object
+        Return o.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(o, args)
+    End Function
+
+    ''' <summary>Leaves the form without the close dialogs, as the end of a test.</summary>
+    Public Sub Quit(ByVal f As MainForm)
+        f.ms.BGM_Stop()
+        f.Dispose()
+    End Sub
+End Module
