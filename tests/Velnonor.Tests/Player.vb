@@ -149,3 +149,42 @@ Public Module Player
         f.Dispose()
     End Sub
 End Module
+
+''' <summary>Steps of play on the game screen, each waiting for what it starts.</summary>
+Public Module Play
+    Public Function Msg(ByVal f As MainForm) As MsgDraw
+        Return GetField(Of MsgDraw)(f, "md_MsgWnd")
+    End Function
+
+    ''' <summary>A left click on the message window, then waits until its message is drawn.</summary>
+    Public Sub Advance(ByVal f As MainForm)
+        Click(f.MsgWndPic, MouseButtons.Left, 100)
+        WaitUntil(Function() Not Msg(f).MW_Drawing)
+    End Sub
+
+    ''' <summary>Start on the title: waits for the game screen.</summary>
+    Public Sub StartGame(ByVal f As MainForm)
+        Click(f.Ro_StartBtnPic)
+        WaitUntil(Function() f.ShownForm = 2 AndAlso Not Msg(f).MW_Drawing)
+    End Sub
+
+    ''' <summary>Clicks through the opening, taking choice 0 or 1 at its select, up to the start message.</summary>
+    Public Sub PlayOpening(ByVal f As MainForm, ByVal choice As Integer)
+        Do Until GetField(Of Boolean)(f, "SelectFlag")
+            Advance(f)
+        Loop
+        MoveTo(f.MsgWndPic, 20, 12 + 20 * choice)
+        Click(f.MsgWndPic, MouseButtons.Left, 100)
+        WaitUntil(Function() Not GetField(Of Boolean)(f, "SelectFlag"))
+        Do While GetField(Of Boolean)(f, "EventShowFlag")
+            Advance(f)
+        Loop
+    End Sub
+
+    ''' <summary>Clicks through the janken start messages until the hands take a pick.</summary>
+    Public Sub ToFirstRound(ByVal f As MainForm)
+        Do Until GetField(Of Boolean)(f, "GamePlayFlag")
+            Advance(f)
+        Loop
+    End Sub
+End Module
