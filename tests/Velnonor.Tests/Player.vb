@@ -188,3 +188,34 @@ Public Module Play
         Loop
     End Sub
 End Module
+
+''' <summary>Rounds of janken_mode 2, where the computer shows its hand first, so a test can pick the outcome.</summary>
+Public Module LaterRounds
+    ''' <summary>Waits for the computer's hand and the later window, then picks the hand that wins or loses.</summary>
+    Public Sub PlayLaterRound(ByVal f As MainForm, ByVal win As Boolean)
+        WaitUntil(Function() f.LaterWndPic.Visible)
+        Dim c As Integer = GetField(Of Short)(f, "C_ChoiceValue")
+        Dim beat As Integer = If(GetField(Of Short)(f, "LaterValue") <= 1, (c + 2) Mod 3, (c + 1) Mod 3)
+        Click(f.ChoicePic(If(win, beat, c)), MouseButtons.Left, 100)
+        WaitUntil(Function() Not Msg(f).MW_Drawing)
+    End Sub
+
+    ''' <summary>Start, the opening with its choice, and the start messages, in janken_mode 2.</summary>
+    Public Function ToLaterRound(ByVal choice As Integer) As MainForm
+        Dim f = StartToTitle()
+        StartGame(f)
+        GameSetting.JankenMode = 2
+        PlayOpening(f, choice)
+        ToFirstRound(f)
+        Return f
+    End Function
+
+    ''' <summary>Clicks the message window until cond holds.</summary>
+    Public Sub AdvanceUntil(ByVal f As MainForm, ByVal cond As Func(Of Boolean))
+        For i As Integer = 1 To 20
+            If cond() Then Exit Sub
+            Advance(f)
+        Next
+        Throw New TimeoutException("not reached by clicks")
+    End Sub
+End Module
