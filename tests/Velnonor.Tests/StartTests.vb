@@ -62,3 +62,31 @@ Public Class TitleTests
              End Sub)
     End Sub
 End Class
+
+<Collection("Player")>
+Public Class SecondLaunchTests
+    Private Shared Function Windows(ByVal name As String) As Integer
+        Dim p = Process.Start(New ProcessStartInfo("xdotool", "search --name . getwindowname %@") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim found As String = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return found.Split(New Char() {ControlChars.Lf}).Count(Function(line) line = name)
+    End Function
+
+    <Fact>
+    Public Sub SecondLaunchMakesTheRunningCopySayItIsRunning()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "velnonor-second-launch")
+        Directory.CreateDirectory(folder)
+        File.Copy(Path.Combine(Dir, "Velnonor.exe"), Path.Combine(folder, "Velnonor.exe"), True)
+        Dim launch = Function() Process.Start(New ProcessStartInfo("mono", Path.Combine(folder, "Velnonor.exe")) With {.UseShellExecute = False})
+        Dim first = launch()
+        Try
+            WaitUntil(Function() Windows("警告") = 1, 20000)
+            Dim second = launch()
+            Assert.True(second.WaitForExit(20000))
+            WaitUntil(Function() Windows("警告") = 2, 10000)
+            Assert.False(first.HasExited)
+        Finally
+            first.Kill()
+        End Try
+    End Sub
+End Class
