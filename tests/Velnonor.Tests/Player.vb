@@ -200,13 +200,23 @@ Public Module LaterRounds
         WaitUntil(Function() Not Msg(f).MW_Drawing)
     End Sub
 
-    ''' <summary>Start, the opening with its choice, and the start messages, in janken_mode 2.</summary>
-    Public Function ToLaterRound(ByVal choice As Integer) As MainForm
+    ''' <summary>Start, the opening with its choice, and the start messages, in this janken_mode.</summary>
+    Public Function ToRound(ByVal mode As Short, Optional ByVal choice As Integer = 0) As MainForm
         Dim f = StartToTitle()
         StartGame(f)
-        GameSetting.JankenMode = 2
+        GameSetting.JankenMode = mode
         PlayOpening(f, choice)
         ToFirstRound(f)
+        Return f
+    End Function
+
+    ''' <summary>Two won rounds in janken_mode 2 and the messages up to the "more" window.</summary>
+    Public Function ToMoreWindow() As MainForm
+        Dim f = ToRound(2)
+        PlayLaterRound(f, True)
+        AdvanceUntil(f, Function() f.LaterWndPic.Visible OrElse f.ComChoiceTimer.Enabled)
+        PlayLaterRound(f, True)
+        AdvanceUntil(f, Function() f.MoreWndPic.Visible)
         Return f
     End Function
 

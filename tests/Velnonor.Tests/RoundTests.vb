@@ -13,11 +13,7 @@ Public Class RoundTests
     Public Sub PlainRoundJudgesHandsAndTakesALife()
         Game(True)
         OnUi(Sub()
-                 Dim f = StartToTitle()
-                 StartGame(f)
-                 GameSetting.JankenMode = 0
-                 PlayOpening(f, 0)
-                 ToFirstRound(f)
+                 Dim f = ToRound(0)
                  Click(f.ChoicePic1, MouseButtons.Left, 100)
                  Dim c As Integer = GetField(Of Short)(f, "C_ChoiceValue")
                  Dim result As Integer = GetField(Of Short)(f, "JudgmentResult")
@@ -34,11 +30,7 @@ Public Class RoundTests
     Public Sub LeftRightRoundFollowsAWinOrLoss()
         Game(True)
         OnUi(Sub()
-                 Dim f = StartToTitle()
-                 StartGame(f)
-                 GameSetting.JankenMode = 1
-                 PlayOpening(f, 0)
-                 ToFirstRound(f)
+                 Dim f = ToRound(1)
                  Dim lives = Function() GetField(Of Integer)(f, "C_LifeCount") + GetField(Of Integer)(f, "P_LifeCount")
                  For i As Integer = 1 To 30
                      If f.LeftChoicePic.Visible Then
@@ -62,7 +54,7 @@ Public Class RoundTests
     Public Sub LaterRoundTimesOutIntoALoss()
         Game(True)
         OnUi(Sub()
-                 Dim f = ToLaterRound(0)
+                 Dim f = ToRound(2)
                  WaitUntil(Function() f.LaterWndPic.Visible)
                  Assert.True(f.ComChoicePic.Visible)
                  WaitUntil(Function() GetField(Of Boolean)(f, "TimeOverFlag") AndAlso Not Msg(f).MW_Drawing, GameSetting.WaitTime + 3000)
@@ -78,7 +70,7 @@ Public Class RoundTests
     Public Sub LaterRoundPickInTimeWins()
         Game(True)
         OnUi(Sub()
-                 Dim f = ToLaterRound(0)
+                 Dim f = ToRound(2)
                  PlayLaterRound(f, True)
                  Assert.Equal(1, GetField(Of Short)(f, "JudgmentResult"))
                  Assert.Equal(1, GetField(Of Integer)(f, "C_LifeCount"))
