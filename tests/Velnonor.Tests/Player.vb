@@ -16,11 +16,25 @@ Public Module Player
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", UserDir)
     End Sub
 
-    ''' <summary>Builds the sample game with the editor stand-in, or removes the game folder.</summary>
-    Public Sub Game(ByVal built As Boolean, Optional ByVal freshUser As Boolean = True)
+    ''' <summary>
+    ''' Builds the sample game with the editor stand-in, or removes the game folder. A setting
+    ''' (a "key;value" line of GameSetting.txt) may be changed first.
+    ''' </summary>
+    Public Sub Game(ByVal built As Boolean, Optional ByVal freshUser As Boolean = True, Optional ByVal setting As String = Nothing)
         If Directory.Exists(Path.Combine(Dir, "Data")) Then Directory.Delete(Path.Combine(Dir, "Data"), True)
         If freshUser AndAlso Directory.Exists(UserDir) Then Directory.Delete(UserDir, True)
-        If built Then Editor.Main(New String() {Path.Combine(Dir, "sample"), Dir})
+        If Not built Then Exit Sub
+        Dim sample As String = Path.Combine(Dir, "sample")
+        If setting IsNot Nothing Then
+            Dim copy As String = Path.Combine(Path.GetTempPath(), "velnonor-sample")
+            Directory.CreateDirectory(copy)
+            File.Copy(Path.Combine(sample, "EventScript.txt"), Path.Combine(copy, "EventScript.txt"), True)
+            Dim key As String = setting.Remove(setting.IndexOf(";") + 1)
+            File.WriteAllLines(Path.Combine(copy, "GameSetting.txt"),
+                               File.ReadAllLines(Path.Combine(sample, "GameSetting.txt")).Select(Function(l) If(l.StartsWith(key), setting, l)))
+            sample = copy
+        End If
+        Editor.Main(New String() {sample, Dir})
     End Sub
 
     ''' <summary>Runs body on a new UI thread and rethrows what it threw.</summary>

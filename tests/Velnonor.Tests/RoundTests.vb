@@ -78,4 +78,20 @@ Public Class RoundTests
                  Quit(f)
              End Sub)
     End Sub
+
+    <Fact>
+    Public Sub LifeCountersReplaceLifePicturesWhenLifeOptIsZero()
+        Game(True, setting:="life_opt;0")
+        OnUi(Sub()
+                 Dim f = ToRound(2)
+                 Assert.True(f.PLifeCountPic.Visible And f.CLifeCountPic.Visible And f.P_LifePic0.Visible)
+                 Assert.False(f.P_LifePic1.Visible Or f.C_LifePic1.Visible)
+                 Dim before As Drawing.Image = f.PLifeCountPic.Image
+                 PlayLaterRound(f, False)
+                 Assert.Equal(1, GetField(Of Integer)(f, "P_LifeCount"))
+                 Assert.NotSame(before, f.PLifeCountPic.Image)
+                 Assert.Equal(f.P_LifePic0.Right + 2, f.PLifeCountPic.Left)
+                 Quit(f)
+             End Sub)
+    End Sub
 End Class
