@@ -11,7 +11,7 @@ Public Class InterruptTests
         OnUi(Sub()
                  Dim f = StartToTitle()
                  StartGame(f)
-                 Dim escape = Sub() GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, New Object() {New KeyEventArgs(Keys.Escape)})
+                 Dim escape = Sub() CallPrivate(f, "OnKeyDown", New KeyEventArgs(Keys.Escape))
                  Dim seen = AnswerDialog(Sub(d) Press(d, "No"))
                  escape()
                  Assert.Equal("ゲーム中断", seen(0))
@@ -31,7 +31,7 @@ End Class
 Public Class OptionTests
     Private Shared Sub Slide(ByVal t As TrackBar, ByVal value As Integer)
         t.Value = value
-        GetType(TrackBar).GetMethod("OnScroll", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(t, New Object() {EventArgs.Empty})
+        CallPrivate(t, "OnScroll", EventArgs.Empty)
     End Sub
 
     <Fact>

@@ -84,24 +84,20 @@ Public Module Player
         Loop
     End Sub
 
-    Private Sub Raise(ByVal c As Control, ByVal name As String, ByVal e As EventArgs)
-        GetType(Control).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, New Object() {e})
-    End Sub
-
     ''' <summary>A click as the control's MouseUp sees it, then the events it starts run.</summary>
     Public Sub Click(ByVal c As Control, Optional ByVal button As MouseButtons = MouseButtons.Left, Optional ByVal wait As Integer = 300)
-        Raise(c, "OnMouseUp", New MouseEventArgs(button, 1, 0, 0, 0))
+        CallPrivate(c, "OnMouseUp", New MouseEventArgs(button, 1, 0, 0, 0))
         Pump(wait)
     End Sub
 
     Public Sub Hover(ByVal c As Control)
-        Raise(c, "OnMouseHover", EventArgs.Empty)
+        CallPrivate(c, "OnMouseHover", EventArgs.Empty)
     End Sub
 
     ''' <summary>Puts the real cursor on a point of the control, for handlers that read Cursor.Position.</summary>
     Public Sub MoveTo(ByVal c As Control, ByVal x As Integer, ByVal y As Integer)
         Cursor.Position = c.PointToScreen(New Drawing.Point(x, y))
-        Raise(c, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, x, y, 0))
+        CallPrivate(c, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, x, y, 0))
     End Sub
 
     ''' <summary>
