@@ -90,6 +90,9 @@ Partial Public Class MainForm
             eventCount = 0
             Do While lineNo <= EventScript.Items.Count - 1
                 line = CStr(EventScript.Items(lineNo))
+                ' Moves past this line first, so a line outside an event, or an event without
+                ' its end tag, cannot stop the scan from advancing.
+                lineNo += 1
                 If line.IndexOf("<event ") = 0 Then
                     eventCount += 1
                     ' Strips "<event " and the closing ">", so "<event intro>" gives "intro". The
@@ -98,7 +101,7 @@ Partial Public Class MainForm
                     eventName = eventName.Remove(eventName.Length - 1)
                     AdminEventName(eventCount - 1) = eventName
                     labelCount = 0
-                    For j = lineNo + 1 To EventScript.Items.Count - 1
+                    For j = lineNo To EventScript.Items.Count - 1
                         line = CStr(EventScript.Items(j))
                         If line <> "</event " & eventName & ">" Then
                             If line.IndexOf("<label ") = 0 Then

@@ -63,7 +63,7 @@ Public Class SaveTests
                  f.sd = sd
                  CallPrivate(f, "WriteSaveData")
                  f.EventScript.Items.Clear()
-                 f.EventScript.Items.AddRange(New Object() {"<event B>", "<label l4>", "</event B>",
+                 f.EventScript.Items.AddRange(New Object() {"<event B>", "<label l4>", "</event B>", "exit;",
                                                            "<event A>", "<label l3>", "<label l1>", "</event A>"})
                  CallPrivate(f, "SetEventAdminInfo")
                  Assert.Equal({"B", "A"}, f.sd.SaveEventName)
