@@ -25,11 +25,12 @@ Public Class XmlSerialize
         'XmlSerializerオブジェクトを生成
         Dim Sr As XmlSerializer = New XmlSerializer(GetType(UserSetting))
         'ファイルが開かれるフォルダ、ファイル名を指定するFileStreamオブジェクトの生成
-        Dim FS As New FileStream(FilePath, FileMode.Open)
-        'デシリアライズ
-        us = DirectCast(Sr.Deserialize(FS), UserSetting)
-        'ファイルを閉じる
-        FS.Close()
+        ' Using closes the file even when the read throws, so a damaged file stays writable.
+        Using FS As New FileStream(FilePath, FileMode.Open)
+            'デシリアライズ
+            us = DirectCast(Sr.Deserialize(FS), UserSetting)
+            'ファイルを閉じる
+        End Using
     End Sub
 
 
@@ -52,11 +53,11 @@ Public Class XmlSerialize
         'XmlSerializerオブジェクトを生成
         Dim Sr As XmlSerializer = New XmlSerializer(GetType(SaveData))
         'ファイルを開く
-        Dim FS As New FileStream(FilePath, FileMode.Open)
-        'デシリアライズ
-        sd = DirectCast(Sr.Deserialize(FS), SaveData)
-        'ファイルを閉じる
-        FS.Close()
+        Using FS As New FileStream(FilePath, FileMode.Open)
+            'デシリアライズ
+            sd = DirectCast(Sr.Deserialize(FS), SaveData)
+            'ファイルを閉じる
+        End Using
     End Sub
 
 #End Region

@@ -77,6 +77,18 @@ Public Class SaveTests
     End Sub
 
     <Fact>
+    Public Sub DamagedSettingsOrSaveFileIsClosedForTheNextWrite()
+        Dim damaged As String = Path.Combine(Path.GetTempPath(), "velnonor-damaged.dat")
+        Dim us As New UserSetting, sd As New SaveData
+        File.WriteAllText(damaged, "<UserSetting")
+        Assert.ThrowsAny(Of InvalidOperationException)(Sub() XmlSerialize.U_DeSerialize(damaged, us))
+        XmlSerialize.U_Serialize(damaged, us)
+        File.WriteAllText(damaged, "<SaveData")
+        Assert.ThrowsAny(Of InvalidOperationException)(Sub() XmlSerialize.S_DeSerialize(damaged, sd))
+        XmlSerialize.S_Serialize(damaged, sd)
+    End Sub
+
+    <Fact>
     Public Sub Version100UserSettingMovesTrueEndFlagsOnce()
         Game(True)
         OnUi(Sub()
