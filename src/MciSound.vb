@@ -37,6 +37,8 @@ Public Class MciSound
     Public BGMPlaying As Boolean = False
     Public SEPlaying As Boolean = False
     Public VoicePlaying As Boolean = False
+    ' The decrypted copies that are open; each is deleted once its alias is closed.
+    Private BGMFile, VoiceFile As String
 
 #End Region
 
@@ -90,8 +92,8 @@ Public Class MciSound
                 ' set before any later BGM_Stop can close it.
                 BGMPlaying = True
                 BGM_SetVolume()
-                'BGMを再生し終えたら削除する
-                My.Computer.FileSystem.DeleteFile(MainForm.TempFolderPath & "\" & FileName)
+                'BGMを閉じたら削除する
+                BGMFile = MainForm.TempFolderPath & "\" & FileName
             Else
                 MessageBox.Show("指定ファイル（" & FileName & "）を再生できません" & ControlChars.CrLf & "ファイルは有効なサウンドファイルではありません", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
@@ -120,6 +122,7 @@ Public Class MciSound
             mciSendString(wkstr, "", 0, 0)
             wkstr = "close BGM"
             mciSendString(wkstr, "", 0, 0)
+            My.Computer.FileSystem.DeleteFile(BGMFile)
             BGMPlaying = False
         End If
     End Sub
@@ -240,8 +243,8 @@ Public Class MciSound
                     ' The one-second poll closes the alias and clears VoicePlaying once the clip
                     ' ends.
                     VoicePlayCheckTimer.Enabled = True
-                    'Voiceを再生し終えたら削除する
-                    My.Computer.FileSystem.DeleteFile(MainForm.TempFolderPath & "\" & FileName)
+                    'Voiceを閉じたら削除する
+                    VoiceFile = MainForm.TempFolderPath & "\" & FileName
                 Else
                     MessageBox.Show("指定ファイル（" & FileName & "）を再生できません" & ControlChars.CrLf & "ファイルは有効なサウンドファイルではありません", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
@@ -271,6 +274,7 @@ Public Class MciSound
             mciSendString(wkstr, "", 0, 0)
             wkstr = "close Voice"
             mciSendString(wkstr, "", 0, 0)
+            My.Computer.FileSystem.DeleteFile(VoiceFile)
             VoicePlaying = False
         End If
     End Sub
@@ -294,6 +298,7 @@ Public Class MciSound
             VoicePlayCheckTimer.Enabled = False
             wkstr = "close Voice"
             mciSendString(wkstr, "", 0, 0)
+            My.Computer.FileSystem.DeleteFile(VoiceFile)
             VoicePlaying = False
         End If
     End Sub
