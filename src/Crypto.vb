@@ -60,18 +60,22 @@ Public Class Crypto
         ReDim DecData(0 To 255)
 
         ' Read returns 0 only at the end of the stream, so this copies 256-byte chunks until the
-        ' whole file is written.
-        Do
-            DecRead = Decryption.Read(DecData, 0, DecData.Length)
+        ' whole file is written. A wrong key or a damaged file throws in Read; both files are
+        ' closed all the same.
+        Try
+            Do
+                DecRead = Decryption.Read(DecData, 0, DecData.Length)
 
-            If DecRead > 0 Then
-                DecFs.Write(DecData, 0, DecRead)
-            End If
-        Loop While 0 < DecRead
+                If DecRead > 0 Then
+                    DecFs.Write(DecData, 0, DecRead)
+                End If
+            Loop While 0 < DecRead
 
-        Decryption.Close()
-        Fs.Close()
-        DecFs.Close()
+            Decryption.Close()
+        Finally
+            Fs.Close()
+            DecFs.Close()
+        End Try
     End Sub
 
     ''' <summary>

@@ -37,15 +37,15 @@ Public Class PictureDraw
 				trnsFlag = True
 			End If
 
+			Dim TmpImg As Bitmap = Nothing
+			Dim DecryptedFile As String
+
+			'復号ファイル名
+			DecryptedFile = MainForm.TempFolderPath & "\" & FileName
 			Try
 				'復号
 				Crypto.Decryption(MainForm.DataFolderPath & "\" & "Img", FileName, MainForm.CryptoKey)
 
-				Dim TmpImg As Bitmap
-				Dim DecryptedFile As String
-
-				'復号ファイル名
-				DecryptedFile = MainForm.TempFolderPath & "\" & FileName
 				'ビットマップファイルのオープン
 				TmpImg = System.Drawing.Bitmap.FromFile(DecryptedFile.Replace("\", "/"))
 
@@ -55,20 +55,24 @@ Public Class PictureDraw
 				'ビットフットから画像を表示
 				g.DrawImage(TmpImg, 0, 0, p.Width, p.Height)
 
-				'ディスポーズ
-				TmpImg.Dispose()
-
-				'復号ファイル削除
-				My.Computer.FileSystem.DeleteFile(DecryptedFile)
-
 				Return True
 			Catch ex As Exception
 				MessageBox.Show("指定ファイル（" & FileName & "）を表示できません" & Chr(13) & Chr(10) & _
 								"ファイルは有効なイメージファイルではありません", _
 							   "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
 				Return False
+			Finally
+				' Runs on success and failure alike, so no bitmap stays open and no decrypted copy
+				' stays in the temp folder.
+				'ディスポーズ
+				If TmpImg IsNot Nothing Then TmpImg.Dispose()
+				g.Dispose()
+
+				'復号ファイル削除
+				If My.Computer.FileSystem.FileExists(DecryptedFile) Then My.Computer.FileSystem.DeleteFile(DecryptedFile)
 			End Try
 		Else
+			g.Dispose()
 			Return False
 		End If
 	End Function
@@ -124,6 +128,8 @@ Public Class PictureDraw
 		pictGraphic.DrawImage(OrgImg, New Rectangle(New Point, _
 		 OrgImg.Size), 0, 0, OrgImg.Width, OrgImg.Height, _
 		 GraphicsUnit.Pixel, imgaImageArt)
+		pictGraphic.Dispose()
+		imgaImageArt.Dispose()
 
 		Return pictImage
 	End Function
@@ -170,7 +176,9 @@ Public Class PictureDraw
 
 		' Mode 0 fades toward a sepia copy of FadedImg, any other mode toward black.
 		If FadedMode = 0 Then
-			gImg.DrawImage(MonotoneEffect(FadedImg, 1), 0, 0, p_Width, p_Height)
+			Using Sepia As Bitmap = MonotoneEffect(FadedImg, 1)
+				gImg.DrawImage(Sepia, 0, 0, p_Width, p_Height)
+			End Using
 		Else
 			gImg.Clear(Color.Black)
 		End If
@@ -196,6 +204,7 @@ Public Class PictureDraw
 
 		gImg.Dispose()
 		bgr.Dispose()
+		cm.Dispose()
 	End Sub
 
 	Public Shared Sub DrawBackColor(ByVal p As PictureBox)
