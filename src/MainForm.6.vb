@@ -501,11 +501,11 @@ Partial Public Class MainForm
     Private Sub DrawStandPic(ByVal FileName As String)
         Dim i, StandPos As Integer
         i = FileName.LastIndexOf(",")
-        ' The argument is "file,position". The text after the last comma is converted to a slot
-        ' index 0–2.
-        StandPos = FileName.Substring(i + 1)
-        FileName = FileName.Remove(i)
         If Not i = -1 Then
+            ' The argument is "file,position". The text after the last comma is converted to a slot
+            ' index 0–2.
+            StandPos = FileName.Substring(i + 1)
+            FileName = FileName.Remove(i)
             If StandPicFlag(StandPos) = False Then   '最初は一番後ろへ
                 ChangeStand_ZOrder(StandPos)
             End If
@@ -561,6 +561,7 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub ReDrawStandPic()
         MainPic.Refresh()
+        Dim OldImg As Image = MainPic.Image
         MainPic.Image = New Bitmap(MainPic.Width, MainPic.Height)
         Dim g As Graphics = Graphics.FromImage(MainPic.Image)
         g.DrawImage(TempMainPic.Image, 0, 0, MainPic.Width, MainPic.Height)
@@ -571,6 +572,7 @@ Partial Public Class MainForm
             End With
         Next
         g.Dispose()
+        If OldImg IsNot Nothing Then OldImg.Dispose()
     End Sub
 
     '===ライン単位選択分岐===
@@ -701,6 +703,7 @@ Partial Public Class MainForm
         Dim i As Integer
 
         TempMsgWndPic.Refresh()
+        Dim OldImg As Image = TempMsgWndPic.Image
         TempMsgWndPic.Image = New Bitmap(TempMsgWndPic.Size.Width, TempMsgWndPic.Size.Height)
         Dim g As Graphics = Graphics.FromImage(TempMsgWndPic.Image)
         g.DrawImage(FramePic.Image, 0, 0, TempMsgWndPic.Width, TempMsgWndPic.Height)
@@ -709,7 +712,9 @@ Partial Public Class MainForm
         ' shadow is offset by one pixel.
         For i = 0 To SelectStr.GetLength(0) - 1
             If ChoiceSelectNo = i And Blink = True Then
-                g.FillRectangle(New SolidBrush(MW_RectColor), SelectStrPoint(i).X, SelectStrPoint(i).Y, SelectStrSize(i).Width, SelectStrSize(i).Height)
+                Using RectBrush As New SolidBrush(MW_RectColor)
+                    g.FillRectangle(RectBrush, SelectStrPoint(i).X, SelectStrPoint(i).Y, SelectStrSize(i).Width, SelectStrSize(i).Height)
+                End Using
             End If
 
             If ExtraPlayFlag = False Then
@@ -730,8 +735,9 @@ Partial Public Class MainForm
         g.Dispose()
 
         ' After this, both boxes share one Bitmap. The next call gives TempMsgWndPic a new one, so
-        ' MsgWndPic keeps showing this frame until then.
+        ' MsgWndPic keeps showing this frame until then, and the frame they shared before is freed.
         MsgWndPic.Image = TempMsgWndPic.Image
+        If OldImg IsNot Nothing Then OldImg.Dispose()
     End Sub
 
 #End Region

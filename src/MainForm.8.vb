@@ -128,7 +128,7 @@ Partial Public Class MainForm
         ' ExtraPlayFlag True leaves the player's life untouched, while the message, voice and
         ' pictures still play.
         If ExtraPlayFlag = False Then
-            If C_LifeCount > 0 Then
+            If P_LifeCount > 0 Then
                 'プレイヤーの体力を減らす
                 P_LifeCount -= 1
                 If GameSetting.LifeOpt = 0 Then
@@ -304,7 +304,9 @@ ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles 
             'もう一回します/終了描画
             For i = 0 To 1
                 If MoreChoice = i And Blink = True Then
-                    gr.FillRectangle(New SolidBrush(MW_RectColor), MoreStr_Point(i).X, MoreStr_Point(i).Y, MoreStr_Size(i).Width, MoreStr_Size(i).Height)
+                    Using RectBrush As New SolidBrush(MW_RectColor)
+                        gr.FillRectangle(RectBrush, MoreStr_Point(i).X, MoreStr_Point(i).Y, MoreStr_Size(i).Width, MoreStr_Size(i).Height)
+                    End Using
                 End If
                 DrawShadowText(gr, MoreModStr(i), MW_Font, New Point(MoreStr_Point(i).X + 1, MoreStr_Point(i).Y + 1), GameSetting.MW_ShadowOpt, MW_ShadowColor)
                 TextRenderer.DrawText(gr, MoreModStr(i), MW_Font, MoreStr_Point(i), MW_FontColor, NoPrefix)
@@ -475,17 +477,22 @@ ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StaffrollTim
             ' plain white text wrapped inside the picture rectangle.
             If GameSetting.StaffrollMode = 0 Then
                 Dim CharacterPath As GraphicsPath = New GraphicsPath()
+                Dim CharacterFamily As New FontFamily("ＭＳ ゴシック")
                 CharacterPath.AddString( _
                 LineFeedConv(GameSetting.StaffrollMsg(MsgPointer)), _
-                New FontFamily("ＭＳ ゴシック"), _
+                CharacterFamily, _
                 FontStyle.Bold, _
                 CInt(20 * Par), New Point(0, 0), StringFormat.GenericDefault)
                 gr.FillPath(Brushes.White, CharacterPath)   'テキストの文字の塗りつぶし処理
                 gr.DrawPath(Pens.DarkSlateGray, CharacterPath)   'テキストの文字のアウトライン描画色を指定
+                CharacterPath.Dispose()
+                CharacterFamily.Dispose()
             Else
                 Dim drawRect As New RectangleF(0, 0, TempStaffrollPic.Width, TempStaffrollPic.Height)
                 gr.FillRectangle(Brushes.Transparent, drawRect)
-                gr.DrawString(LineFeedConv(GameSetting.StaffrollMsg(MsgPointer)), New Font("ＭＳ ゴシック", CInt(14 * Par), FontStyle.Bold), Brushes.White, drawRect)
+                Using StaffFont As New Font("ＭＳ ゴシック", CInt(14 * Par), FontStyle.Bold)
+                    gr.DrawString(LineFeedConv(GameSetting.StaffrollMsg(MsgPointer)), StaffFont, Brushes.White, drawRect)
+                End Using
             End If
             '後始末
             gr.Dispose()
@@ -499,6 +506,7 @@ ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StaffrollTim
             ' Right click opens options modally whatever EventShowFlag is.
             Dim OptionFrm As New OptionForm(ms, us)
             OptionFrm.ShowDialog()
+            OptionFrm.Dispose()
         ElseIf e.Button = MouseButtons.Left AndAlso EventShowFlag = True Then
             If MsgWndDrawFlag = True Then
                 MsgWindowDraw(False)
@@ -529,6 +537,7 @@ ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StaffrollTim
         If e.Button = MouseButtons.Right Then
             Dim OptionFrm As New OptionForm(ms, us)
             OptionFrm.ShowDialog()
+            OptionFrm.Dispose()
         End If
     End Sub
 
@@ -595,6 +604,7 @@ ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles 
         If e.Button = MouseButtons.Right Then
             Dim OptionFrm As New OptionForm(ms, us)
             OptionFrm.ShowDialog()
+            OptionFrm.Dispose()
         ElseIf e.Button = MouseButtons.Left Then
             ' A left click leaves the game-over screen for the title.
             GameOverPic.Visible = False

@@ -84,6 +84,7 @@ Public Class MsgDraw
         With TempMsgWndPic
 
             .Refresh()
+            Dim OldImg As Image = .Image
             .Image = New Bitmap(.Size.Width, .Size.Height)
             Dim g As Graphics = Graphics.FromImage(.Image)
             Dim DrawString As String
@@ -104,7 +105,8 @@ Public Class MsgDraw
             For i = 0 To MsgArray.Length - 1
                 If MsgOverFlag = True Then Exit For
                 'テキストのサイズを取得する
-                s_Size = TextRenderer.MeasureText(g, MsgArray(i), fnt, New Size(), TextFormatFlags.NoPrefix)
+                ' An empty line measures as zero, so a blank is measured for it to keep its height.
+                s_Size = TextRenderer.MeasureText(g, If(MsgArray(i) = "", " ", MsgArray(i)), fnt, New Size(), TextFormatFlags.NoPrefix)
                 ' Adds 2 px of spacing to every measured line height.
                 s_Size.Height = s_Size.Height + 2
                 If s_Size.Width > DrawSize.Width Then
@@ -175,8 +177,9 @@ Public Class MsgDraw
             Next
             g.Dispose()
             ' The visible box receives the bitmap only after all drawing, so no half-drawn frame
-            ' is shown.
+            ' is shown. The bitmap that both boxes held before is then freed.
             MsgWndPic.Image = .Image
+            If OldImg IsNot Nothing Then OldImg.Dispose()
         End With
     End Sub
 
