@@ -416,6 +416,7 @@ Public Class EventForm
         Dim path As GraphicsPath
         Dim fontStyleS As Integer
         Dim StaffFont As Font
+        Dim StaffFamily As FontFamily
         Dim StaffRollWindow As RectangleF
 
         If TittleForm.StaffRollMode = 0 Then
@@ -424,9 +425,12 @@ Public Class EventForm
             fontStyleS = 1
 
             If TittleForm.uSetting.ScreenSize = 0 Then FontSize = 20 Else FontSize = 25
-            path.AddString(MsgString.LineFeedConversion(TittleForm.StaffRollMsg(MsgPointer)), New FontFamily("ＭＳ ゴシック"), fontStyleS, FontSize, New Point(0, 0), System.Drawing.StringFormat.GenericDefault)
+            StaffFamily = New FontFamily("ＭＳ ゴシック")
+            path.AddString(MsgString.LineFeedConversion(TittleForm.StaffRollMsg(MsgPointer)), StaffFamily, fontStyleS, FontSize, New Point(0, 0), System.Drawing.StringFormat.GenericDefault)
             g.FillPath(Brushes.White, path)
             g.DrawPath(Pens.DarkSlateGray, path)
+            path.Dispose()
+            StaffFamily.Dispose()
         Else
             'スタッフロール用ウィンドウ
             StaffRollWindow = New RectangleF(0, 0, p_Width, p_Height)
@@ -461,6 +465,7 @@ Public Class EventForm
             'オプションフォームを表示する。
             Dim DispOption As New OptionForm(TittleForm.s, TittleForm.uSetting, 3)
             DispOption.ShowDialog()
+            DispOption.Dispose()
 
             ' The options dialog may change ScreenSize, so the layout is rebuilt afterwards.
             MeFormResize()
@@ -498,6 +503,7 @@ Public Class EventForm
             'オプションフォームを表示する。
             Dim DispOption As New OptionForm(TittleForm.s, TittleForm.uSetting, 3)
             DispOption.ShowDialog()
+            DispOption.Dispose()
 
             MeFormResize()
         End If

@@ -48,6 +48,7 @@ Public Class GameOverForm
 
             Dim OptionFormDialog As New OptionForm(TittleForm.s, TittleForm.uSetting, 4)
             OptionFormDialog.ShowDialog()
+            OptionFormDialog.Dispose()
 
 
         ElseIf e.Button = Windows.Forms.MouseButtons.Left Then

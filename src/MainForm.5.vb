@@ -87,6 +87,7 @@ Partial Public Class MainForm
                 Dim OptForm As New OptionForm(ms, us)
                 ' ShowDialog blocks, so the title screen takes no input until options close.
                 OptForm.ShowDialog()
+                OptForm.Dispose()
             End If
         End If
     End Sub
@@ -237,6 +238,7 @@ Partial Public Class MainForm
                     ' its own, so the highlighted image is laid over the others without the normal
                     ' version behind it.
                     .Image = New Bitmap(.Width, .Height)
+                    g.Dispose()
                     g = Graphics.FromImage(.Image)
 
 
@@ -308,7 +310,7 @@ Partial Public Class MainForm
 
             ' When buttons are hidden after a choice, this returns with TempSelectBtnPic left as a
             ' fresh blank bitmap, so the decided message and info window get an empty backdrop.
-            If GameSetting.SelectBtn_Visible = False And BtnClickFlag = True Then Exit Sub
+            If GameSetting.SelectBtn_Visible = False And BtnClickFlag = True Then g.Dispose() : Exit Sub
             If ExtraPlayFlag = False Then
                 For i = 0 To GameSetting.EntryCount - 1
                     ' The chosen character is left out here and drawn last as its cursor image, so
@@ -453,6 +455,7 @@ Partial Public Class MainForm
                     g.DrawImage(DecidPic(ChoiceCharNo).Image, .Left, .Top, .Width, .Height)
                 End With
             End If
+            g.Dispose()
         End With
 
         With InfoWndBgPic
@@ -504,6 +507,7 @@ Partial Public Class MainForm
             If e.Button = Windows.Forms.MouseButtons.Right Then
                 Dim OptForm As New OptionForm(ms, us)
                 OptForm.ShowDialog()
+                OptForm.Dispose()
             End If
         End If
     End Sub

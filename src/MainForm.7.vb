@@ -685,6 +685,7 @@ Partial Public Class MainForm
         'フォーム幅に収まる最大の文字列を作る
         With TempLaterWndPic
             .Refresh()
+            Dim OldImg As Image = .Image
             .Image = New Bitmap(.Size.Width, .Size.Height)
             backG = Graphics.FromImage(.Image)
             backG.DrawImage(FramePic.Image, 0, 0, .Width, .Height)
@@ -715,8 +716,9 @@ Partial Public Class MainForm
             TextRenderer.DrawText(backG, LaterStr, Later_Font, loc, MW_FontColor, TextFormatFlags.NoPrefix)
             backG.Dispose()
             ' The image is built on TempLaterWndPic and only then handed to LaterWndPic, so the
-            ' visible box receives the finished image in one step.
+            ' visible box receives the finished image in one step. The one they shared is freed.
             LaterWndPic.Image = .Image
+            If OldImg IsNot Nothing Then OldImg.Dispose()
         End With
     End Sub
 

@@ -597,6 +597,7 @@ Public Class TittleForm
             If e.Button = Windows.Forms.MouseButtons.Right Then
                 Dim optform As New OptionForm(s, Me.uSetting, 0)
                 optform.ShowDialog()
+                optform.Dispose()
             End If
         End If
     End Sub
