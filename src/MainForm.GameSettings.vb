@@ -194,7 +194,7 @@ Partial Public Class MainForm
         Dim readFlag As Boolean = False
         Dim chkStr As String = ""
         Dim endStr As String = ""
-        Dim dummy(0) As String '補助用配列変数
+        Dim tempMsg(0) As String '補助用配列変数
         Dim msgcnt As Integer
 
         ' Encoding.Default is the system ANSI code page, so the file's lines and file names must
@@ -274,7 +274,7 @@ Partial Public Class MainForm
                                 Case "starting_msg" 'スタートメッセージ
                                     GameSetting.StartingMsg = value
                                 Case "janken_msg1" 'スタート時じゃんけん開始メッセージ
-                                    msgcnt = MsgPreservation(value, dummy)
+                                    msgcnt = MsgPreservation(value, tempMsg)
                                     ' ReDim X(n) gives n + 1 slots, so a msgcnt of 2 gives indexes 0
                                     ' to 2. The message array itself is then replaced by the clone
                                     ' below.
@@ -284,9 +284,9 @@ Partial Public Class MainForm
                                     ' here. Each voice key must come after its message key in the
                                     ' file.
                                     ReDim GameSetting.JankenVoice1(msgcnt)
-                                    ' dummy is reused for every multi-line key, so Clone gives this
+                                    ' tempMsg is reused for every multi-line key, so Clone gives this
                                     ' setting its own array instead of sharing one with later keys.
-                                    GameSetting.JankenMsg1 = CType(dummy.Clone(), String())
+                                    GameSetting.JankenMsg1 = CType(tempMsg.Clone(), String())
                                 Case "janken_msg2" '引き分け時じゃんけん開始メッセージ
                                     GameSetting.JankenMsg2 = value
                                 Case "janken_msg3" '買ったor負けたあとのじゃんけん開始メッセージ
@@ -308,30 +308,30 @@ Partial Public Class MainForm
                                 Case "pw_msg" '勝った時のメッセージ
                                     GameSetting.PW_Msg = value
                                 Case "pw_next_msg" '続行選択時に相手が勝っていたときのメッセージ
-                                    msgcnt = MsgPreservation(value, dummy)
+                                    msgcnt = MsgPreservation(value, tempMsg)
                                     ReDim GameSetting.PW_NextMsg(msgcnt)
                                     ' As with janken_msg1, this resets PW_NextVoice to empty slots, so
                                     ' pw_next_voice must come later in the section.
                                     ReDim GameSetting.PW_NextVoice(msgcnt)
-                                    GameSetting.PW_NextMsg = CType(dummy.Clone(), String())
+                                    GameSetting.PW_NextMsg = CType(tempMsg.Clone(), String())
                                 Case "cw_msg" '負けた時のメッセージ
                                     GameSetting.CW_Msg = value
                                 Case "cw_next_msg" '続行選択時に相手が負けていたときのメッセージ
-                                    msgcnt = MsgPreservation(value, dummy)
+                                    msgcnt = MsgPreservation(value, tempMsg)
                                     ReDim GameSetting.CW_NextMsg(msgcnt)
                                     ' As with janken_msg1, this resets CW_NextVoice, so cw_next_voice
                                     ' must come later in the section.
                                     ReDim GameSetting.CW_NextVoice(msgcnt)
-                                    GameSetting.CW_NextMsg = CType(dummy.Clone(), String())
+                                    GameSetting.CW_NextMsg = CType(tempMsg.Clone(), String())
                                 Case "draw_msg" 'あいこの時のメッセージ
                                     GameSetting.DrawMsg = value
                                 Case "more_msg" 'もあに移行する時のメッセージ
-                                    msgcnt = MsgPreservation(value, dummy)
+                                    msgcnt = MsgPreservation(value, tempMsg)
                                     ReDim GameSetting.MoreMsg(msgcnt)
                                     ' As with janken_msg1, this resets MoreVoice, so more_voice must
                                     ' come later in the section.
                                     ReDim GameSetting.MoreVoice(msgcnt)
-                                    GameSetting.MoreMsg = CType(dummy.Clone(), String())
+                                    GameSetting.MoreMsg = CType(tempMsg.Clone(), String())
                                 Case "more_y_msg" 'もあに移行する時の相手のメッセージ
                                     GameSetting.MoreYesMsg = value
                                 Case "more_n_msg" 'もあに移行しない時の相手のメッセージ
@@ -339,9 +339,9 @@ Partial Public Class MainForm
                                 Case "starting_voice" 'スタートメッセージ
                                     GameSetting.StartingVoice = value
                                 Case "janken_voice1" 'スタート時じゃんけん開始メッセージ
-                                    msgcnt = MsgPreservation(value, dummy)
+                                    msgcnt = MsgPreservation(value, tempMsg)
                                     ReDim GameSetting.JankenVoice1(msgcnt)
-                                    GameSetting.JankenVoice1 = CType(dummy.Clone(), String())
+                                    GameSetting.JankenVoice1 = CType(tempMsg.Clone(), String())
                                 Case "janken_voice2" '引き分け時じゃんけん開始メッセージ
                                     GameSetting.JankenVoice2 = value
                                 Case "janken_voice3" '買ったor負けたあとのじゃんけん開始メッセージ
@@ -355,21 +355,21 @@ Partial Public Class MainForm
                                 Case "pw_voice" '勝った時のメッセージ
                                     GameSetting.PW_Voice = value
                                 Case "pw_next_voice" '続行選択時に相手が勝っていたときのメッセージ
-                                    msgcnt = MsgPreservation(value, dummy)
+                                    msgcnt = MsgPreservation(value, tempMsg)
                                     ReDim GameSetting.PW_NextVoice(msgcnt)
-                                    GameSetting.PW_NextVoice = CType(dummy.Clone(), String())
+                                    GameSetting.PW_NextVoice = CType(tempMsg.Clone(), String())
                                 Case "cw_voice" '負けた時のメッセージ
                                     GameSetting.CW_Voice = value
                                 Case "cw_next_voice" '続行選択時に相手が負けていたときのメッセージ
-                                    msgcnt = MsgPreservation(value, dummy)
+                                    msgcnt = MsgPreservation(value, tempMsg)
                                     ReDim GameSetting.CW_NextVoice(msgcnt)
-                                    GameSetting.CW_NextVoice = CType(dummy.Clone(), String())
+                                    GameSetting.CW_NextVoice = CType(tempMsg.Clone(), String())
                                 Case "draw_voice" 'あいこの時のメッセージ
                                     GameSetting.DrawVoice = value
                                 Case "more_voice" 'もあに移行する時のメッセージ
-                                    msgcnt = MsgPreservation(value, dummy)
+                                    msgcnt = MsgPreservation(value, tempMsg)
                                     ReDim GameSetting.MoreVoice(msgcnt)
-                                    GameSetting.MoreVoice = CType(dummy.Clone(), String())
+                                    GameSetting.MoreVoice = CType(tempMsg.Clone(), String())
                                 Case "more_y_voice" 'もありを選択した時のメッセージ
                                     GameSetting.MoreYesVoice = value
                                 Case "more_n_voice" 'もあなしを選択した時のメッセージ

@@ -20,7 +20,7 @@ Partial Public Class MainForm
 #End Region
 
 #Region "Judgment関連"
-    Private Sub Judgment(ByVal LR_ChoiceVaue As Integer)
+    Private Sub Judgment(ByVal LR_ChoiceValue As Integer)
         ' Next(2) gives 0 or 1, matching the two LR choices and the two TurnsPic frames.
         Dim CharValue As Integer = New Random().Next(2)
         ' When J_JudgmentResult is 1 a guess equal to CharValue wins, otherwise an equal guess
@@ -35,7 +35,7 @@ Partial Public Class MainForm
             ' second.
             My.Application.DoEvents()
             Thread.Sleep(1000)
-            If LR_ChoiceVaue = CharValue Then
+            If LR_ChoiceValue = CharValue Then
                 LR_ChoiceControlDraw(False)
                 PlayerWin()
             Else
@@ -51,7 +51,7 @@ Partial Public Class MainForm
             ImageCopy(TurnsPic(CharValue), LR_ComChoicePic)
             My.Application.DoEvents()
             Thread.Sleep(1000)
-            If LR_ChoiceVaue = CharValue Then
+            If LR_ChoiceValue = CharValue Then
                 LR_ChoiceControlDraw(False)
                 PlayerLose()
             Else

@@ -15,7 +15,7 @@ Partial Public Class MainForm
     'イベント処理
     '***************************************************
     Private Function EventProcessing(ByVal Sign As String, ByVal EventName As String) As Boolean
-        Dim Exist As Boolean = True
+        Dim Missing As Boolean = True
         Dim i, j As Integer
         Dim Temp As String
         Dim RequirementStr As String
@@ -27,7 +27,7 @@ Partial Public Class MainForm
             ' For leaves the outer scan at the closing tag. Without one, copying runs to the end
             ' of EventScript.
             If "<event " & ExeEventName & ">" = CType(EventScript.Items(i), String) Then
-                Exist = False
+                Missing = False
                 ExeEventScript.Items.Clear()
                 j = i + 1
                 Do While j <= EventScript.Items.Count - 1
@@ -40,7 +40,7 @@ Partial Public Class MainForm
                 Loop
             End If
         Next
-        If Not Exist Then
+        If Not Missing Then
             EventShowFlag = True
             RequirementStr = GameSetting.RouteSetting
             Temp = ""
@@ -101,12 +101,12 @@ Partial Public Class MainForm
                             End If
                         Else
                             j = Requirement.IndexOf("\")
-                            Dim aaaaa, bbbbb As String
-                            aaaaa = Sign & Requirement.Remove(j)
-                            bbbbb = Requirement.Substring(j + 1)
+                            Dim ReqEventName, ReqLabelName As String
+                            ReqEventName = Sign & Requirement.Remove(j)
+                            ReqLabelName = Requirement.Substring(j + 1)
                             i = -1
                             For i2 = 0 To AdminEventName.Length - 1
-                                If aaaaa = AdminEventName(i2) Then
+                                If ReqEventName = AdminEventName(i2) Then
                                     i = i2
                                     Exit For
                                 End If
@@ -114,7 +114,7 @@ Partial Public Class MainForm
                             EventCurrentLb = -1
                             If Not i = -1 Then
                                 For i3 = 0 To AdminLabelName(i).Length - 1
-                                    If bbbbb = AdminLabelName(i)(i3) Then
+                                    If ReqLabelName = AdminLabelName(i)(i3) Then
                                         EventCurrentLb = i3
                                         Exit For
                                     End If
@@ -164,7 +164,7 @@ Partial Public Class MainForm
     Private Function RouteJudgment(ByVal Sign As String, ByVal Requirement As String, ByVal Logical As String) As Boolean
         Dim i, j As Integer
         Dim AllEndFlag As Boolean
-        Dim aaaaa, bbbbb, Temp As String
+        Dim ReqEventName, ReqLabelName, Temp As String
         Dim EventCurrentEp, EventCurrentLb As Integer
         Dim Pointer As Integer
         Dim JudgeRequirement As Boolean
@@ -180,11 +180,11 @@ Partial Public Class MainForm
                 Temp = Requirement.Remove(Pointer)
                 Requirement = Requirement.Substring(Pointer + Logical.Length)
                 Pointer = Temp.IndexOf("\")
-                aaaaa = Sign & Temp.Remove(Pointer)
-                bbbbb = Temp.Substring(Pointer + 1)
+                ReqEventName = Sign & Temp.Remove(Pointer)
+                ReqLabelName = Temp.Substring(Pointer + 1)
                 EventCurrentEp = -1
                 For i = 0 To AdminEventName.Length - 1
-                    If aaaaa = AdminEventName(i) Then
+                    If ReqEventName = AdminEventName(i) Then
                         EventCurrentEp = i
                         Exit For
                     End If
@@ -192,7 +192,7 @@ Partial Public Class MainForm
                 EventCurrentLb = -1
                 If Not EventCurrentEp = -1 Then
                     For j = 0 To AdminLabelName(EventCurrentEp).Length - 1
-                        If bbbbb = AdminLabelName(EventCurrentEp)(j) Then
+                        If ReqLabelName = AdminLabelName(EventCurrentEp)(j) Then
                             EventCurrentLb = j
                             Exit For
                         End If
@@ -220,11 +220,11 @@ Partial Public Class MainForm
                 End If
             Else
                 Pointer = Requirement.IndexOf("\")
-                aaaaa = Sign & Requirement.Remove(Pointer)
-                bbbbb = Requirement.Substring(Pointer + 1)
+                ReqEventName = Sign & Requirement.Remove(Pointer)
+                ReqLabelName = Requirement.Substring(Pointer + 1)
                 EventCurrentEp = -1
                 For i = 0 To AdminEventName.Length - 1
-                    If aaaaa = AdminEventName(i) Then
+                    If ReqEventName = AdminEventName(i) Then
                         EventCurrentEp = i
                         Exit For
                     End If
@@ -232,7 +232,7 @@ Partial Public Class MainForm
                 EventCurrentLb = -1
                 If Not EventCurrentEp = -1 Then
                     For j = 0 To AdminLabelName(EventCurrentEp).Length - 1
-                        If bbbbb = AdminLabelName(EventCurrentEp)(j) Then
+                        If ReqLabelName = AdminLabelName(EventCurrentEp)(j) Then
                             EventCurrentLb = j
                             Exit For
                         End If
@@ -307,7 +307,6 @@ Partial Public Class MainForm
     Private Function ScriptProcessing() As Boolean
         Dim Command, EventScriptLine, Work As String
         Dim i As Integer
-        Dim aaaaa As Boolean
 
         ' Lines are "command;argument". Lines without ";", such as "<label …>" markers, are
         ' skipped, so playback runs on through following labels until "exit". Unknown commands are
@@ -442,33 +441,27 @@ Partial Public Class MainForm
                         Work = Work.Substring(5)
                         Work = Work.Remove(Work.Length - 1)
                         i = Work.IndexOf(">,<フェイス:")
-                        aaaaa = PictureDraw.LoadPicture(PW_Pic, Work.Remove(i))
                         ' The flag records whether loading succeeded. The face image and its flag
                         ' are left untouched while FaceFlag is off.
-                        PW_PicFlag = aaaaa
+                        PW_PicFlag = PictureDraw.LoadPicture(PW_Pic, Work.Remove(i))
                         If GameSetting.FaceFlag Then
-                            aaaaa = PictureDraw.LoadPicture(PW_FacePic, Work.Substring(i + 8))
-                            PW_FacePicFlag = aaaaa
+                            PW_FacePicFlag = PictureDraw.LoadPicture(PW_FacePic, Work.Substring(i + 8))
                         End If
                     Case "set_cw_img"
                         Work = Work.Substring(5)
                         Work = Work.Remove(Work.Length - 1)
                         i = Work.IndexOf(">,<フェイス:")
-                        aaaaa = PictureDraw.LoadPicture(CW_Pic, Work.Remove(i))
-                        CW_PicFlag = aaaaa
+                        CW_PicFlag = PictureDraw.LoadPicture(CW_Pic, Work.Remove(i))
                         If GameSetting.FaceFlag Then
-                            aaaaa = PictureDraw.LoadPicture(CW_FacePic, Work.Substring(i + 8))
-                            CW_FacePicFlag = aaaaa
+                            CW_FacePicFlag = PictureDraw.LoadPicture(CW_FacePic, Work.Substring(i + 8))
                         End If
                     Case "set_draw_img"
                         Work = Work.Substring(5)
                         Work = Work.Remove(Work.Length - 1)
                         i = Work.IndexOf(">,<フェイス:")
-                        aaaaa = PictureDraw.LoadPicture(DrawPic, Work.Remove(i))
-                        DrawPicFlag = aaaaa
+                        DrawPicFlag = PictureDraw.LoadPicture(DrawPic, Work.Remove(i))
                         If GameSetting.FaceFlag Then
-                            aaaaa = PictureDraw.LoadPicture(DrawFacePic, Work.Substring(i + 8))
-                            DrawFacePicFlag = aaaaa
+                            DrawFacePicFlag = PictureDraw.LoadPicture(DrawFacePic, Work.Substring(i + 8))
                         End If
                     Case "exit"
                         EventShowFlag = False

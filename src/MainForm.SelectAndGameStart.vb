@@ -73,7 +73,7 @@ Partial Public Class MainForm
     End Sub
 
     'エクストラ(ロゴ)ボタンマウスオーバー時処理
-    Private Sub ExtratBtnPic_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExtraBtnPic.MouseHover
+    Private Sub ExtraBtnPic_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExtraBtnPic.MouseHover
         If BtnClickFlag = False Then
             Ro_ExtraBtnPic.Visible = True
             ExtraBtnPic.Visible = False
@@ -591,7 +591,7 @@ Partial Public Class MainForm
 
     Public Sub GameSettingFormat()
         Dim x, j, i As Integer
-        Dim Temp1, Temp2 As String
+        Dim ScriptLine, RouteName As String
         'ゲームスタート出力フラグ(シーン選択時使用)
 
         GamePlayFlag = False
@@ -648,14 +648,14 @@ Partial Public Class MainForm
             ' Every script line starting "<event " plus the character's sign becomes one route
             ' with only the main choice.
             For x = 0 To EventScript.Items.Count - 1
-                Temp1 = EventScript.Items.Item(x)
-                Temp2 = ""
-                If Temp1.IndexOf("<event " & Sign) = 0 Then
-                    'Temp2 = 同一サインを除外したラベル名
-                    Temp2 = Temp1.Substring(6 + 1 + Sign.Length)
-                    Temp2 = Temp2.Remove(Temp2.Length - 1)
+                ScriptLine = EventScript.Items.Item(x)
+                RouteName = ""
+                If ScriptLine.IndexOf("<event " & Sign) = 0 Then
+                    'RouteName = 同一サインを除外したラベル名
+                    RouteName = ScriptLine.Substring(6 + 1 + Sign.Length)
+                    RouteName = RouteName.Remove(RouteName.Length - 1)
                     'RouteSetting = ルート名と選択肢
-                    GameSetting.RouteSetting += Temp2 & "//< :メイン>" & "$$"
+                    GameSetting.RouteSetting += RouteName & "//< :メイン>" & "$$"
                 End If
             Next
         End If

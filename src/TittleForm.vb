@@ -573,7 +573,7 @@ Public Class TittleForm
     End Sub
 
     ' ボタンにカーソルを合わせた時の処理
-    Private Sub ExtratBtnPic_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExtraBtnPic.MouseHover
+    Private Sub ExtraBtnPic_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExtraBtnPic.MouseHover
         If BtnClickFlag = False Then
             ExtraRolloverPic.Visible = True
             ExtraBtnPic.Visible = False
