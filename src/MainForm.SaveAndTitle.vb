@@ -269,7 +269,7 @@ Partial Public Class MainForm
 #Region "イベントプロシージャ(MainForm)"
     Private Sub MainForm_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Select Case ShownForm
-            Case 0
+            Case FormNo.GameTittle
                 ' Saving happens only after the title screen has been reached. Closing during the
                 ' opening fade writes nothing.
                 If MeStartingFlag Then
@@ -300,7 +300,7 @@ Partial Public Class MainForm
 
                     End Try
                 End If
-            Case 1
+            Case FormNo.SelectChar
                 ' While a start click is being processed, closing is cancelled without asking.
                 If BtnClickFlag = False Then
                     Dim r As DialogResult
@@ -519,7 +519,7 @@ Partial Public Class MainForm
         Call DrawExtraBtnPic()
         TittlePic.Visible = True
         ' ShownForm 0 makes the next close save the data and exit.
-        ShownForm = 0
+        ShownForm = FormNo.GameTittle
         ms.BGM_Play(GameSetting.TittleBGM, True)
     End Sub
     ''' <summary>

@@ -149,7 +149,7 @@ Partial Public Class MainForm
 
         'キャラ選択背景の表示
         SelectBgPic.Visible = True
-        ShownForm = 1
+        ShownForm = FormNo.SelectChar
 
         If GameSetting.InfoPic_Enabled = True Then
             'キャラ情報紹介を表示

@@ -53,7 +53,7 @@ Partial Public Class MainForm
 	''' Short covers -32768 to 32767, which is plenty for the form and character numbers kept in
 	''' Short fields here.
 	''' </summary>
-	Public ShownForm As Short = 0					't_Formの検索用
+	Public ShownForm As Short = FormNo.GameTittle					't_Formの検索用
 
 	Private BtnClickFlag As Boolean = False			'ボタン重複クリック回避フラグ
 	Public ChoiceCharNo As Short					'選択されたキャラクタ

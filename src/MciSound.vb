@@ -199,10 +199,10 @@ Public Class MciSound
 
         ' The 255 NULs act as the reply buffer. MCI writes the mode into its start, and the NULs
         ' are stripped so "stopped" plus 248 NULs compares as "stopped".
-        statusstr = New String(Chr(0), 255)
+        statusstr = New String(ControlChars.NullChar, 255)
         wkstr = "status SE mode"
         mciSendString(wkstr, statusstr, Len(statusstr), 0)
-        statusstr = Replace(statusstr, Chr(0), "")
+        statusstr = Replace(statusstr, ControlChars.NullChar, "")
         ' Any other mode, such as "playing", leaves the alias open until a later tick.
         If statusstr = "stopped" Then
             SEPlayCheckTimer.Enabled = False
@@ -290,10 +290,10 @@ Public Class MciSound
         Dim wkstr As String
 
         ' Same buffer handling as SEPlayCheckTimer_Tick.
-        statusstr = New String(Chr(0), 255)
+        statusstr = New String(ControlChars.NullChar, 255)
         wkstr = "status Voice mode"
         mciSendString(wkstr, statusstr, Len(statusstr), 0)
-        statusstr = Replace(statusstr, Chr(0), "")
+        statusstr = Replace(statusstr, ControlChars.NullChar, "")
         If statusstr = "stopped" Then
             VoicePlayCheckTimer.Enabled = False
             wkstr = "close Voice"

@@ -196,7 +196,7 @@ Public Class MsgDraw
             ' Every "<br>" becomes a single CR. For example "a<br>b" becomes "a", CR, "b".
             CarriageReturnPoint = MsgLine.IndexOf("<br>")
             If CarriageReturnPoint > -1 Then
-                MsgLine = MsgLine.Remove(CarriageReturnPoint) & Chr(13) & MsgLine.Substring(CarriageReturnPoint + 4)
+                MsgLine = MsgLine.Remove(CarriageReturnPoint) & vbCr & MsgLine.Substring(CarriageReturnPoint + 4)
             Else
                 MsgEndFlag = True
             End If

@@ -57,7 +57,7 @@ Public Class PictureDraw
 
 				Return True
 			Catch ex As Exception
-				MessageBox.Show("指定ファイル（" & FileName & "）を表示できません" & Chr(13) & Chr(10) & _
+				MessageBox.Show("指定ファイル（" & FileName & "）を表示できません" & vbCrLf & _
 								"ファイルは有効なイメージファイルではありません", _
 							   "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
 				Return False

@@ -18,7 +18,7 @@ Public Class Resize
         ' previous DrawRatio.
         Select Case MainForm.us.ScreenMode
             'ウインドウモード
-            Case 0
+            Case ScreenMode.Window
                 'フォームのサイズ設定
                 tp.Location = New System.Drawing.Point(0, 0)
                 tp.Size = New System.Drawing.Size(Resol_Width, Resol_Height)
@@ -32,7 +32,7 @@ Public Class Resize
                 f.FormBorderStyle = FormBorderStyle.FixedSingle
                 f.WindowState = FormWindowState.Normal
                 '通常(フル)モード
-            Case 1
+            Case ScreenMode.FullScreen
                 'スクリーンの幅を取得
                 ClientWidth = My.Computer.Screen.Bounds.Width
                 'スクリーンの高さを取得
