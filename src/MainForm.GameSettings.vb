@@ -160,15 +160,15 @@ Partial Public Class MainForm
                                 ' must come before MonotoneEffect.
                                 PictureDraw.LoadPicture(ChoicePic(0), value)
                                 'モノクロ画像の処理
-                                NoChoicePic(0).Image = CType(PictureDraw.MonotoneEffect(ChoicePic(0).Image, 0), Image)
+                                NoChoicePic(0).Image = PictureDraw.MonotoneEffect(ChoicePic(0).Image, 0)
                             Case "choice_img2" '選択用画像（２）
                                 PictureDraw.LoadPicture(ChoicePic(1), value)
                                 'モノクロ画像の処理
-                                NoChoicePic(1).Image = CType(PictureDraw.MonotoneEffect(ChoicePic(1).Image, 0), Image)
+                                NoChoicePic(1).Image = PictureDraw.MonotoneEffect(ChoicePic(1).Image, 0)
                             Case "choice_img3" '選択用画像（３）
                                 PictureDraw.LoadPicture(ChoicePic(2), value)
                                 'モノクロ画像の処理
-                                NoChoicePic(2).Image = CType(PictureDraw.MonotoneEffect(ChoicePic(2).Image, 0), Image)
+                                NoChoicePic(2).Image = PictureDraw.MonotoneEffect(ChoicePic(2).Image, 0)
                         End Select
                     ElseIf data = "</easy>" Then
                         Exit Do
