@@ -23,8 +23,7 @@ Public Class Crypto
         Alg.Key = ResizeBytesArray(KeyArray, Alg.Key.Length)
         Alg.IV = ResizeBytesArray(KeyArray, Alg.IV.Length)
 
-        Dim EncFile As String = fileName
-        Dim Fs As New FileStream(MainForm.LocalAppFolderPath & "\" & EncFile, FileMode.Create, FileAccess.Write)
+        Dim Fs As New FileStream(MainForm.LocalAppFolderPath & "\" & fileName, FileMode.Create, FileAccess.Write)
         Dim Trans As ICryptoTransform = Alg.CreateEncryptor
         Dim Encryption As New CryptoStream(Fs, Trans, CryptoStreamMode.Write)
 
@@ -52,8 +51,7 @@ Public Class Crypto
         Dim Trans As ICryptoTransform = Alg.CreateDecryptor
         Dim Decryption As New CryptoStream(Fs, Trans, CryptoStreamMode.Read)
 
-        Dim DecFile As String = fileName
-        Dim DecFs As New FileStream(MainForm.TempFolderPath & "\" & DecFile, FileMode.Create, FileAccess.Write)
+        Dim DecFs As New FileStream(MainForm.TempFolderPath & "\" & fileName, FileMode.Create, FileAccess.Write)
         Dim DecData As Byte()
         Dim DecRead As Integer
 

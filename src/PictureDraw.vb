@@ -139,26 +139,23 @@ Public Class PictureDraw
 		Dim g As Graphics
 		Dim Width As Integer
 		Dim Height As Integer
-		Dim Img As Image
 
 		'グラフィックオブジェクト取得
 		g = p.CreateGraphics
 
 		Width = p.Width
 		Height = p.Height
-		Img = FadedImg
 
 		' Ten frames with alpha 0.9 down to 0.0, 50 ms apart, block the calling thread for about
 		' half a second.
 		For I As Integer = 9 To 0 Step -1
 			Console.WriteLine(I * 0.1!)
-			DrawFadedImage(g, Img, I * 0.1!, Width, Height, FadedImg, FadedMode)
+			DrawFadedImage(g, FadedImg, I * 0.1!, Width, Height, FadedImg, FadedMode)
 			System.Threading.Thread.Sleep(50)
 		Next I
 
-		' Img is the caller's FadedImg itself, so the caller's image is disposed here and must not
-		' be used after FadeOut returns.
-		Img.Dispose()
+		' The caller's image is disposed here and must not be used after FadeOut returns.
+		FadedImg.Dispose()
 		g.Dispose()
 	End Sub
 
