@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class GameSetting
     '基本状況を扱う変数
-    Public Shared VersionInfo As Integer = 100                 'バージョン  ※エラー候補1
+    Public Shared VersionInfo As Integer = 100                 'バージョン
 
     '画面設定を扱う変数
     Public Shared ScreenRatio As Short = 0           'スクリーン比率
@@ -121,9 +121,6 @@ Public Class GameSetting
     Public Shared SelectBtn_ZOrder(2) As Integer             '選択ボタンのzオーダー
     Public Shared SelectBtn_MonoEffect As Boolean = True    'モノクロ切り替えエフェクト
     Public Shared SelectBtn_Visible As Boolean = True       '選択ボタンの表示切替
-
-    '選択画面で使用する変数
-    '※時間管理変数の誤謬を防ぐため，JankenMainの変数と統一する。
 
     'ジャンケンメイン画面で使用する変数
     Public Shared Life_Size As Size                         'ライフ画像サイズ

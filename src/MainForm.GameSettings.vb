@@ -4,7 +4,7 @@ Imports System.Text
 Partial Public Class MainForm
     Inherits Form
 
-    'シナリオファイル「GameSetting.dat」の一般設定項目読み込み（７）
+    'シナリオファイル「GameSetting.dat」の一般設定項目読み込み
     Private Sub ReadGameFormComnSetting()
 
         ' Reads the shared options from GameSetting.dat under TempFolderPath. If the <easy> tag is
@@ -124,7 +124,7 @@ Partial Public Class MainForm
     End Sub
 
 
-    'シナリオファイル「GameSetting.dat」の一般設定項目読み込み（４）
+    'シナリオファイル「GameSetting.dat」の一般設定項目読み込み
     Private Sub ReadGameFormComnImg()
 
         ' Needs FramePic, plus ChoicePic and NoChoicePic each holding at least three created

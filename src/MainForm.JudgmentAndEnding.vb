@@ -5,20 +5,6 @@ Imports System.Threading   '処理速度制限のためSleepを使用する場�
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-#Region "グローバル変数"
-
-    'ユーザー設定とShownForm
-
-    '暗号キー
-
-    '一時フォルダパス
-
-    'MoreWndの文字情報
-    'じゃんけんタイム関連
-    'もう一回関連
-    'Pic Flag
-#End Region
-
 #Region "Judgment関連"
     Private Sub Judgment(ByVal LR_ChoiceValue As Integer)
         ' Next(2) gives 0 or 1, matching the two LR choices and the two TurnsPic frames.
@@ -587,7 +573,7 @@ ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StaffrollTim
         Return MsgLine
     End Function
 
-#Region " "
+#Region "ゲームオーバー関連"
     Private Sub GameOverFormShown()
         ms.Voice_Stop()
         ' The save is written before the game-over screen appears.

@@ -1,15 +1,6 @@
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-#Region "フィールド変数"
-
-    'メッセージウインドウカラー
-
-    'イベント制御フィールド変数
-
-    '選択肢フィールド変数
-#End Region
-
 #Region "メソッド"
     '***************************************************
     'イベント処理

@@ -145,7 +145,6 @@ Partial Public Class MainForm
 	Private P_ChoiceValue As Short					'プレイヤー選択結果
 	Private C_ChoiceValue As Short					'キャラクタ選択結果
 
-	'追加
 	Private LaterValue As Short						'追加判定結果格納バナナ後出し用
 
 	''' <summary>
@@ -154,7 +153,6 @@ Partial Public Class MainForm
 	''' </summary>
 	Private ElapsedTime As Integer					'経過時間(ミリ秒)
 
-	'追加
 	Private J_JudgmentResult As Short				'じゃんけんの勝敗結果
 	Private JudgmentResult As Short					'壱対壱の勝敗結果
 
