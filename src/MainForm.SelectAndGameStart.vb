@@ -109,17 +109,17 @@ Partial Public Class MainForm
     'キャラ選択フォームが表示された時の初期処理
     Private Sub SelectFormShown()
         Dim i As Integer
-        ' キャラ選択ボタンを初期幻
+        ' キャラ選択ボタンを初期化
         For i = 0 To 2
             SelectBtnPic(i).Visible = False
             Ro_SelectBtnPic(i).Visible = False
         Next i
 
-        'キャラ選択ボタン幻を作成
+        'キャラ選択ボタン画像を作成
         MakeSelectBtnImg()
 
         For i = 0 To GameSetting.EntryCount - 1
-            'キャラ選択ボタンの幻
+            'キャラ選択ボタンの表示
             If ExtraPlayFlag = False Then
                 SelectBtnPic(i).Visible = True
             Else
@@ -174,20 +174,20 @@ Partial Public Class MainForm
     Private Sub CharChange()
         Dim i As Integer
         For i = 0 To GameSetting.EntryCount - 1
-            'キャラカーソルの幻
+            'キャラカーソルの非表示
             Ro_SelectBtnPic(i).Visible = False
         Next i
-        'キャラカーソルの幻
+        'キャラカーソルの表示
         Ro_SelectBtnPic(ChoiceCharNo).Visible = True
 
         If GameSetting.InfoPic_Enabled = True Then
-            'キャラ紹介用背景を創作
+            'キャラ紹介用背景を作成
             MakeInfoWndBgImg()
             CompoundPic(CharInfoPic, InfoPic(ChoiceCharNo).Image, TempSelectBtnPic.Image)
         End If
     End Sub
 
-    'キャラ選択ボタンの幻成
+    'キャラ選択ボタン画像の作成
     Public Sub MakeSelectBtnImg()
         Dim i, x As Integer
         With TempSelectBtnPic
@@ -242,7 +242,7 @@ Partial Public Class MainForm
                     g = Graphics.FromImage(.Image)
 
 
-                    'キャラ選択カーソルの幻
+                    'キャラ選択カーソル画像の作成
                     If ExtraPlayFlag = False Then
                         For x = 0 To GameSetting.EntryCount - 1
                             If GameSetting.SelectBtn_ZOrder(x) <= GameSetting.EntryCount - 1 And GameSetting.SelectBtn_ZOrder(i) <> GameSetting.SelectBtn_ZOrder(x) Then
@@ -281,7 +281,7 @@ Partial Public Class MainForm
         End With
     End Sub
 
-    'キャラ選択ボタンの幻成
+    '背景を切り出して画像を合成
     Public Sub CompoundPic(ByVal p As PictureBox, ByVal Img As Image, ByVal TempImg As Image)
         Dim g As Graphics
         Dim rc As Rectangle
@@ -289,7 +289,7 @@ Partial Public Class MainForm
             .Refresh()
             .Image = New Bitmap(.Width, .Height)
             g = Graphics.FromImage(.Image)
-            'メモリイメージのキャンパスサイズの比 率で切り取り位置とサイズを相対的に決定する
+            'メモリイメージのキャンパスサイズの比率で切り取り位置とサイズを相対的に決定する
             rc = New Rectangle(p.Left, p.Top, .Width, .Height)
             'メモリイメージに背景画像を描出する
             g.DrawImage(TempImg, 0, 0, rc, GraphicsUnit.Pixel)
@@ -300,7 +300,7 @@ Partial Public Class MainForm
         End With
     End Sub
 
-    'キャラ紹介用背景を創作
+    'キャラ紹介用背景を作成
     Public Sub MakeInfoWndBgImg()
         Dim x As Integer
         With TempSelectBtnPic
@@ -343,7 +343,7 @@ Partial Public Class MainForm
             End If
 
             With Ro_SelectBtnPic(ChoiceCharNo)
-                'キャラ選択カーソルの幻
+                'キャラ選択カーソルの描画
                 g.DrawImage(Ro_SelectPic(ChoiceCharNo).Image, .Left, .Top, .Width, .Height)
 
             End With
@@ -392,14 +392,14 @@ Partial Public Class MainForm
             Next i
         End If
 
-        'キャラ紹介用背景を創作
+        'キャラ紹介用背景を作成
         MakeInfoWndBgImg()
 
         If GameSetting.InfoPic_Enabled = True Then
             'キャラ情報紹介を非表示にする
             CharInfoPic.Visible = False
 
-            'キャラ選択説明用メッセージの創作・描画
+            'キャラ選択説明用メッセージの作成・描画
             CompoundPic(CharDecidPic, DecidPic(ChoiceCharNo).Image, TempSelectBtnPic.Image)
             CharDecidPic.Visible = True
         End If
@@ -411,7 +411,7 @@ Partial Public Class MainForm
             ' The window is cleared before it is shown, so the previous character's message does
             ' not flash.
             md_InfoWnd.DrawMsgStr("")
-            'キャラ選択メッセージの創作・描画
+            'キャラ選択メッセージの作成・描画
             InfoWndBgPic.Visible = True
             md_InfoWnd.DrawMsgChar(GameSetting.InfoMsg(ChoiceCharNo))
             ms.Voice_Play(GameSetting.InfoVoice(ChoiceCharNo))
@@ -450,7 +450,7 @@ Partial Public Class MainForm
             g = Graphics.FromImage(.Image)
             g.DrawImage(TempSelectBtnPic.Image, 0, 0, .Width, .Height)
             If GameSetting.InfoPic_Enabled = True Then
-                'キャラ選択説明用メッセージの創作・描画
+                'キャラ選択説明用メッセージの作成・描画
                 With CharDecidPic
                     g.DrawImage(DecidPic(ChoiceCharNo).Image, .Left, .Top, .Width, .Height)
                 End With
@@ -463,7 +463,7 @@ Partial Public Class MainForm
             .Refresh()
             .Image = New Bitmap(.Width, .Height)
             g = Graphics.FromImage(.Image)
-            'メモリイメージのキャンパスサイズの比 率で切り取り位置とサイズを相対的に決定する
+            'メモリイメージのキャンパスサイズの比率で切り取り位置とサイズを相対的に決定する
             TempRec = New Rectangle(.Left, .Top, .Width, .Height)
             'メモリイメージに背景画像を描出する
             g.DrawImage(TempInfoWndBgPic.Image, 0, 0, TempRec, GraphicsUnit.Pixel)

@@ -145,7 +145,7 @@ Partial Public Class MainForm
 	Private P_ChoiceValue As Short					'プレイヤー選択結果
 	Private C_ChoiceValue As Short					'キャラクタ選択結果
 
-	Private LaterValue As Short						'追加判定結果格納バナナ後出し用
+	Private LaterValue As Short						'追加判定結果格納(後出し用)
 
 	''' <summary>
 	''' An Integer holds at most 2147483647 milliseconds, which is about 24.8 days. A single play

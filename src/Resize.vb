@@ -84,7 +84,7 @@ Public Class Resize
         ' cover the same area.
         With MainForm
             'フォームのクライアント
-            '転生先
+            'PR画像
             SetPictureBoxProperty(.PRPic, .TittlePic.Width, .TittlePic.Height, .TittlePic.Left, .TittlePic.Top)
             '一時表示用ボタンピクチャー
             SetPictureBoxProperty(.TempTittleBtnPic, .TittlePic.Width, .TittlePic.Height, .TittlePic.Left, .TittlePic.Top)
