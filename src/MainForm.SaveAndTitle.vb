@@ -283,7 +283,7 @@ Partial Public Class MainForm
                     XmlSerialize.S_Serialize(TempFolderPath & "\Save.dat", sd)
                     Crypto.Encryption("Save.dat", CryptoKey)
 
-                    'MSS.dllを停止・破棄
+                    'BGMを停止・フォントを破棄
                     ms.BGM_Stop()
                     MW_Font.Dispose()
                     Later_Font.Dispose()
